@@ -467,6 +467,13 @@ Public Class usrClient
         Me.Hide()
     End Sub
 
+    ' The stored Datum, the blocked days and the duplicate check all compare the picker text in
+    ' this format.
+    Public Sub SetMyCustomFormat()
+        pckDate.Format = DateTimePickerFormat.Custom
+        pckDate.CustomFormat = "dddd, d. MMMM yyyy"
+    End Sub
+
     Private Sub chbKurs_CheckedChanged(sender As Object, e As EventArgs) Handles chbKurs.CheckedChanged
 
     End Sub
