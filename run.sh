@@ -24,7 +24,7 @@ SOURCE db/schema.sql;
 SOURCE db/beispieldaten.sql;
 SQL
 export ELVIVIO_DB="server=127.0.0.1; Port=$PORT; uid=elvivio; pwd=elvivio; database=FHVDSTUDENTEN; SslMode=None"
-export LANG=de_DE.UTF-8
+export LANG=de_DE.UTF-8 DOTNET_CLI_UI_LANGUAGE=en
 
 case "${1:-}" in
   test)

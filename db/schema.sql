@@ -1,4 +1,5 @@
 -- Tables and columns that ElviVio's SQL uses. Datum columns hold the date picker's text,
+SET NAMES utf8mb4;
 -- e.g. 'Freitag, 18. Dezember 2026', because the program stores and compares pckDate.Text.
 DROP TABLE IF EXISTS Eintragungen, Gesperrte, Studenten, Status, Sprachkurse, Studiengruppen;
 
