@@ -38,6 +38,7 @@ Module Kriterienkatalog
                 ' to match the stored Datum format.
                 If reader("Datum") = checkdate Then
                     MsgBox("Der Tag ist für das Eigenstudium gesperrt. Begründung: " & reader("Begrundung"))
+                    con.Close()
                     Return False
                 End If
             Loop
@@ -79,7 +80,9 @@ Module Kriterienkatalog
             Loop
             reader.Close()
         Catch ex As Exception
+            MsgBox(ex.Message)
             con.Close()
+            Return False
         End Try
         con.Close()
 
@@ -132,7 +135,9 @@ Module Kriterienkatalog
 
             reader.Close()
         Catch ex As Exception
+            MsgBox(ex.Message)
             con.Close()
+            Return False
         End Try
         con.Close()
         ' Only students with Archiv = 0 are counted, so archived students do not raise the quota.
@@ -241,8 +246,9 @@ Module Kriterienkatalog
             ' empty string so the parameter has a value.
             com.Parameters.AddWithValue("@Kursname", If(kursname, ""))
             reader = com.ExecuteReader
-            reader.Read()
-            Fehlquote = reader("Fehlquote")
+            If reader.Read() Then
+                Fehlquote = reader("Fehlquote")
+            End If
             reader.Close()
         Catch ex As Exception
             MsgBox("2 " & ex.Message)
@@ -374,6 +380,7 @@ Module Kriterienkatalog
                 Dim tageseintrag As DateTime = CDate(reader("Datum"))
                 If Math.Abs(DateDiff(intervall, tageseintrag, Convert.ToDateTime(checkdate))) = 1 Then
                     MsgBox("Es ist bereits ein EST am Vortag/Folgetag gebucht. Eintragung kann daher nicht erfolgen.")
+                    con.Close()
                     Return False
                 End If
             Loop

@@ -147,9 +147,12 @@ Public Class usrClient
             Loop
             myReader.Close()
         Catch ex As Exception
-            ' After a read error the booking still goes on. Values that stay Nothing are sent as
-            ' empty strings by the inserts below.
+            ' A read error ends the booking with nothing stored. Values that stay Nothing because
+            ' no row was found are sent as empty strings by the inserts below.
+            MsgBox(ex.Message)
             conn.Close()
+            Me.Enabled = True
+            Exit Sub
         End Try
 
         conn.Close()
@@ -222,7 +225,8 @@ Public Class usrClient
             End If
         Catch ex As Exception
             MsgBox(ex.Message)
-
+            ' Nothing was stored, so the day added to the list above is taken out again.
+            lstEingetragen.Items.RemoveAt(lstEingetragen.Items.Count - 1)
             conn.Close()
 
         End Try
@@ -397,26 +401,25 @@ Public Class usrClient
             Loop
 
             myReader.Close()
+
+            '#######################################################################
+            'Nachdem der User über die Löschung informiert wurde - wird die Info Spalte auf "0" gesetzt.
+            'damit er beim nächsten Mal nicht noch mal informiert wird.
+            '#######################################################################
+
+            ' This must run after the reading loop above, in the same Try: if the reading fails,
+            ' Info stays as it is. It resets Info on all of this student's entries, so each
+            ' deletion notice appears only once.
+            command.CommandText = "UPDATE Eintragungen SET  `Info` = 0 WHERE stud_id= (SELECT `Studenten`.`stud_id` FROM Studenten WHERE `Studenten`.`Matrikelnummer`=@matrikel);"
+            command.Parameters.Clear()
+            command.Parameters.AddWithValue("@matrikel", usrLogin1.txtMatrikel.Text)
+            command.ExecuteNonQuery()  'SQL Statement ausführen
             conn.Close()
         Catch ex As Exception
             MsgBox("4 " & ex.Message)
             conn.Close()
         End Try
 
-
-        '#######################################################################
-        'Nachdem der User über die Löschung informiert wurde - wird die Info Spalte auf "0" gesetzt.
-        'damit er beim nächsten Mal nicht noch mal informiert wird.
-        '#######################################################################
-
-        conn.Open()
-        ' This must run after the reading loop above. It resets Info on all of this student's
-        ' entries, so each deletion notice appears only once.
-        command.CommandText = "UPDATE Eintragungen SET  `Info` = 0 WHERE stud_id= (SELECT `Studenten`.`stud_id` FROM Studenten WHERE `Studenten`.`Matrikelnummer`=@matrikel);"
-        command.Parameters.Clear()
-        command.Parameters.AddWithValue("@matrikel", usrLogin1.txtMatrikel.Text)
-        command.ExecuteNonQuery()  'SQL Statement ausführen
-        conn.Close()
 
         Me.Text = "Est Student ver. 1." & Version.Clientversion & " - Startseite"
 

@@ -61,6 +61,14 @@ Public Class Auftraege
                Anmelden("1001")
                Assert.Empty(texte)
            End Sub)
+        ' With an archived record under the same number the reset fails; the start page still opens.
+        Sql("INSERT INTO Studenten (Matrikelnummer, Name, Vorname, studgru_id, sprachkurs_id, Archiv) VALUES ('1001', 'Muster', 'Max', 1, 1, 1)")
+        Ui(Sub()
+               Dim texte = Antworten()
+               Anmelden("1001")
+               Assert.Equal({"4 Subquery returns more than 1 row"}, texte)
+               Assert.Equal("Est Student ver. 1.0 - Startseite", F.usrClient.Text)
+           End Sub)
     End Sub
 
     <Fact> Sub Datum_und_gewaehlter_Tag_fuellen_die_Listen_der_Gruppe_und_des_Kurses()
