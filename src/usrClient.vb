@@ -248,7 +248,7 @@ Public Class usrClient
 
     End Sub
 
-    Private Sub client1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub usrClient_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         Dim kursname As String
         Dim EstProTag As Integer
@@ -461,7 +461,7 @@ Public Class usrClient
     End Sub
 
 
-    Private Sub Button1_Click_1(sender As Object, e As EventArgs) Handles cmdAdmin.Click
+    Private Sub cmdAdmin_Click(sender As Object, e As EventArgs) Handles cmdAdmin.Click
         ' The day list is emptied before the admin form is shown and filled.
         adminform.lstTage.Items.Clear()
 
