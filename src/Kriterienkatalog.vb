@@ -116,7 +116,7 @@ Module Kriterienkatalog
         con.ConnectionString = Connection.Conection
         com.Connection = con
         Dim Gruppe As String
-        Dim MaxEsttage As Integer
+        Dim Tagesquote As Integer
         Dim Quote As Integer
         Dim Anzahl As Integer
         Dim SQLName As String
@@ -164,19 +164,19 @@ Module Kriterienkatalog
             ' The result is truncated, not rounded. A small group can therefore get a quota of 0,
             ' and then every booking is refused.
             quotetext = CInt(Math.Truncate((Anzahl * Quote) / 100))
-            MaxEsttage = quotetext
+            Tagesquote = quotetext
         Catch
         End Try
 
         Select Case Formname
             Case "usrClient"
-                If usrClient.lstGleich.Items.Count >= MaxEsttage Then
-                    MsgBox("Die Quote von " & MaxEsttage & "/Tag ist bereits erreicht.")
+                If usrClient.lstGleich.Items.Count >= Tagesquote Then
+                    MsgBox("Die Quote von " & Tagesquote & "/Tag ist bereits erreicht.")
                     Return False
                 End If
             Case "adminform"
-                If adminform.lstGleich.Items.Count >= MaxEsttage Then
-                    MsgBox("Die Quote von " & MaxEsttage & "/Tag ist bereits erreicht.")
+                If adminform.lstGleich.Items.Count >= Tagesquote Then
+                    MsgBox("Die Quote von " & Tagesquote & "/Tag ist bereits erreicht.")
                     Return False
                 End If
         End Select

@@ -68,7 +68,7 @@ Public Class usrClient
             End If
         End If
 
-        Dim haselementi As Integer
+        Dim antwort As Integer
 
         Dim sprachkurswunsch As String
 
@@ -77,10 +77,10 @@ Public Class usrClient
 
 
         ' Only Yes continues. No and Cancel both return to the form with nothing stored.
-        haselementi = MsgBox("Die Bedingungen sind erfüllt. Sind sie sicher, dass sie das folgende Datum für das Eigenstudium anmelden möchten?" & vbCrLf & vbCrLf _
+        antwort = MsgBox("Die Bedingungen sind erfüllt. Sind sie sicher, dass sie das folgende Datum für das Eigenstudium anmelden möchten?" & vbCrLf & vbCrLf _
                              & pckDate.Text & sprachkurswunsch, MsgBoxStyle.YesNoCancel)
 
-        If haselementi = vbNo Or haselementi = vbCancel Then
+        If antwort = vbNo Or antwort = vbCancel Then
             Me.Enabled = True
             Exit Sub
         Else
@@ -119,8 +119,8 @@ Public Class usrClient
 
 
         Dim Gruppenname As String
-        Dim tempSPname As String
-        Dim tempMatdaten As String
+        Dim sprachkurs_id As String
+        Dim kursname As String
         Dim stud_id As String
 
 
@@ -142,8 +142,8 @@ Public Class usrClient
             Do While myReader.Read()
                 Gruppenname = myReader("Studiengruppe").ToString()
                 stud_id = myReader("stud_id")
-                tempSPname = myReader("sprachkurs_id").ToString()
-                tempMatdaten = myReader("Kursname")
+                sprachkurs_id = myReader("sprachkurs_id").ToString()
+                kursname = myReader("Kursname")
             Loop
             myReader.Close()
         Catch ex As Exception
@@ -164,7 +164,7 @@ Public Class usrClient
                 Dim Eintragungen As ListViewItem
 
                 Eintragungen = lstEingetragen.Items.Add(pckDate.Text)
-                Eintragungen.SubItems.Add(tempMatdaten) 'Kursname
+                Eintragungen.SubItems.Add(kursname) 'Kursname
                 ' This text must match the Status value that the insert looks up, so the list
                 ' shows the same state as the stored row.
                 Eintragungen.SubItems.Add("Noch nicht bestätigt") 'Status
@@ -207,7 +207,7 @@ Public Class usrClient
                 command.Parameters.AddWithValue("@datum", pckDate.Text)
                 command.Parameters.AddWithValue("@stud_id", If(stud_id, ""))
                 command.Parameters.AddWithValue("@wann", daten(0) & " um " & daten(1))
-                command.Parameters.AddWithValue("@sprachkurs_id", If(tempSPname, ""))
+                command.Parameters.AddWithValue("@sprachkurs_id", If(sprachkurs_id, ""))
                 ' The Windows login name is stored both as the one who set the status and as the
                 ' one who made the entry.
                 command.Parameters.AddWithValue("@statvonwem", Environ("USERNAME"))
@@ -251,9 +251,9 @@ Public Class usrClient
     Private Sub usrClient_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         Dim kursname As String
-        Dim EstProTag As Integer
+        Dim Fehlquote As Integer
         Dim AnzahlTage As String
-        Dim treffpunkt As String
+        Dim studiengruppe As String
 
         txt2.Text = "" 'das ist das Label für die Verbleibenden ESCTs
         ' Setting Value raises pckDate_ValueChanged, which refreshes the lists once more.
@@ -272,8 +272,8 @@ Public Class usrClient
         conn.ConnectionString = Connection.Conection()               'lässt den Verbindungsstring aus dem Module berechen
         command.Connection = conn                                   'deklariert conn als den Verbindungspunkt
         Dim myReader As MySqlDataReader                             'der neue Reader
-        Dim hasValueString As String                                'ist als Vergleich für die Ausgabe des Select-Befehls nötig
-        Dim hasValue As String              'temp ist als Variable die den Return-Value des commands zunächst als string aufnimmt.
+        Dim adminWert As String                                'ist als Vergleich für die Ausgabe des Select-Befehls nötig
+        Dim vollerName As String              'nimmt den Return-Value des commands zunächst als string auf.
 
         Try
             conn.Open() 'Hier wird die Verbindung zu SQL geöffnet
@@ -282,14 +282,14 @@ Public Class usrClient
             command.Parameters.AddWithValue("@matrikel", usrLogin1.txtMatrikel.Text)
             myReader = command.ExecuteReader()
             Do While myReader.Read()
-                hasValue = myReader("Vorname") & " " & myReader("Name")
-                treffpunkt = (myReader("Studiengruppe"))
+                vollerName = myReader("Vorname") & " " & myReader("Name")
+                studiengruppe = (myReader("Studiengruppe"))
                 kursname = myReader("Kursname").ToString()
 
-                hasValueString = myReader("Admin").ToString
+                adminWert = myReader("Admin").ToString
                 ' Only the value "x" shows the admin button. It is hidden in the designer and
                 ' stays hidden otherwise.
-                If hasValueString = "x" Then
+                If adminWert = "x" Then
                     cmdAdmin.Visible = True
                 End If
             Loop
@@ -301,19 +301,19 @@ Public Class usrClient
             conn.Close()
         End Try
 
-        txt1.Text = "Name: " & hasValue & " Studiengruppe: " & treffpunkt & " Sprachkurs: " & kursname
+        txt1.Text = "Name: " & vollerName & " Studiengruppe: " & studiengruppe & " Sprachkurs: " & kursname
 
         'Tage kalender werden und ESTProTag bekommt die Anzahl festgelegt
         Try
             conn.Open() 'Hier wird die Verbindung zu SQL geöffnet
             command.CommandText = "SELECT `Studiengruppen`.`Fehlquote` AS `Fehlquote`, `Studiengruppen`.`AnzahlTage` AS `AnzahlTage`, `Studiengruppen`.`Semvon` AS `Semvon`, `Studiengruppen`.`Sembis` AS `Sembis` FROM Studiengruppen WHERE Studiengruppe = @gruppe " 'Hier wird die Anzahl der Eigentage erfragt.
             command.Parameters.Clear()
-            command.Parameters.AddWithValue("@gruppe", If(treffpunkt, ""))
+            command.Parameters.AddWithValue("@gruppe", If(studiengruppe, ""))
             myReader = command.ExecuteReader()
             Do While myReader.Read()
                 ' Fehlquote is a percentage of the group that may be absent at the same time. It
                 ' is used in the quota calculation below.
-                EstProTag = (myReader("Fehlquote")) 'Als Label wird die Tage plus die Anzahl der Tage die bleiben ausgegeben.
+                Fehlquote = (myReader("Fehlquote")) 'Als Label wird die Tage plus die Anzahl der Tage die bleiben ausgegeben.
                 AnzahlTage = (myReader("AnzahlTage"))
                 ' The picker is limited to the semester. MinDate is set first, so Semvon must not
                 ' be later than the current MaxDate, or the setter throws.
@@ -337,7 +337,7 @@ Public Class usrClient
             conn.Open() 'Hier wird die Verbindung zu SQL geöffnet
             command.CommandText = "select * FROM Studenten WHERE Archiv = 0 AND studgru_id = (SELECT `Studiengruppen`.`studgru_id` FROM Studiengruppen WHERE `Studiengruppen`.`Studiengruppe` = @gruppe );"
             command.Parameters.Clear()
-            command.Parameters.AddWithValue("@gruppe", If(treffpunkt, ""))
+            command.Parameters.AddWithValue("@gruppe", If(studiengruppe, ""))
             myReader = command.ExecuteReader()
             Do While myReader.Read()
                 temp = myReader("Name").ToString()
@@ -360,7 +360,7 @@ Public Class usrClient
             Dim calcstu As Integer
             ' Worked example: 25 students at a Fehlquote of 10 gives 2.5, which Fix truncates to
             ' 2. With fewer than 10 students at 10 %, the result is 0.
-            calcstu = CInt(Fix(iStudenten * EstProTag / 100))
+            calcstu = CInt(Fix(iStudenten * Fehlquote / 100))
             estquote = calcstu
 
         Catch ex As Exception
