@@ -25,7 +25,6 @@ Module Kriterienkatalog
 
         con.ConnectionString = Connection.Conection
         com.Connection = con
-        Dim SQLstring As String
 
         Try
             con.Open()
@@ -66,7 +65,6 @@ Module Kriterienkatalog
 
         con.ConnectionString = Connection.Conection
         com.Connection = con
-        Dim Gruppe As String
         Dim MaxEsttage As Integer
         Try
             con.Open()
@@ -75,7 +73,6 @@ Module Kriterienkatalog
             com.Parameters.AddWithValue("@Matrikelnummer", usrLogin1.txtMatrikel.Text)
             reader = com.ExecuteReader
             Do While (reader.Read())
-                Gruppe = reader("Studiengruppe").ToString
                 MaxEsttage = reader("AnzahlTage").ToString
             Loop
             reader.Close()
@@ -115,12 +112,9 @@ Module Kriterienkatalog
 
         con.ConnectionString = Connection.Conection
         com.Connection = con
-        Dim Gruppe As String
         Dim Tagesquote As Integer
         Dim Quote As Integer
         Dim Anzahl As Integer
-        Dim SQLName As String
-        Dim SQLstring As String
         Try
             con.Open()
             com.CommandText = "select `Studiengruppen`.`Fehlquote` AS `Fehlquote`, `Studiengruppen`.`Studiengruppe` AS `Studiengruppe` FROM Studiengruppen, Studenten WHERE `Studenten`.`studgru_id`=`Studiengruppen`.`studgru_id` AND `Studenten`.`Matrikelnummer`= @Matrikelnummer;"
@@ -130,7 +124,6 @@ Module Kriterienkatalog
             reader = com.ExecuteReader
             Do While (reader.Read())
                 Quote = reader("Fehlquote")
-                Gruppe = reader("Studiengruppe").ToString
             Loop
 
             reader.Close()
@@ -149,7 +142,6 @@ Module Kriterienkatalog
             com.Parameters.AddWithValue("@Matrikelnummer", usrLogin1.txtMatrikel.Text)
             reader = com.ExecuteReader
             Do While (reader.Read())
-                SQLName = reader("Name").ToString
                 Anzahl = Anzahl + 1
             Loop
             reader.Close()
@@ -160,11 +152,9 @@ Module Kriterienkatalog
         con.Close()
 
         Try
-            Dim quotetext As Integer
             ' The result is truncated, not rounded. A small group can therefore get a quota of 0,
             ' and then every booking is refused.
-            quotetext = CInt(Math.Truncate((Anzahl * Quote) / 100))
-            Tagesquote = quotetext
+            Tagesquote = CInt(Math.Truncate((Anzahl * Quote) / 100))
         Catch
         End Try
 
@@ -197,7 +187,6 @@ Module Kriterienkatalog
 
         con.ConnectionString = Connection.Conection
         com.Connection = con
-        Dim Name As String
         If Formname = "usrClient" Then
             Try
                 con.Open()
@@ -207,7 +196,6 @@ Module Kriterienkatalog
                 reader = com.ExecuteReader
                 Do While (reader.Read())
                     kursname = reader("Kursname")
-                    Name = reader("Name").ToString
                     Anzahlgruppe = Anzahlgruppe + 1
                 Loop
                 reader.Close()
@@ -227,7 +215,6 @@ Module Kriterienkatalog
                 reader = com.ExecuteReader
                 Do While (reader.Read())
                     kursname = reader("Kursname")
-                    Name = reader("Name").ToString
                     Anzahlgruppe = Anzahlgruppe + 1
                 Loop
                 reader.Close()
@@ -291,7 +278,6 @@ Module Kriterienkatalog
 
         con.ConnectionString = Connection.Conection
         com.Connection = con
-        Dim SQLstring As String
         Dim buchungsdatum As DateTime = CDate(checkdate)
         Dim vorlauf As Integer
         Try
@@ -314,9 +300,7 @@ Module Kriterienkatalog
             Return True
         End If
 
-        Dim intervall As DateInterval = DateInterval.Day
         Dim tageexakt As Integer
-        Dim von = DateInterval.Day
         tageexakt = vorlauf
         ' WeekdayName returns the name in the current culture. The German names below only match
         ' when the culture is German; otherwise no weekend days are added.
@@ -333,13 +317,12 @@ Module Kriterienkatalog
             tageexakt = tageexakt + 1
         ElseIf Wochentag = "Sonntag" Then
             tageexakt = tageexakt + 0
-        Else
         End If
 
         ' The span is counted from yesterday at the current time, so the booking date must lie
         ' more than tageexakt days past that point.
-        If DateDiff(intervall, Now.AddDays(-1), buchungsdatum) <= tageexakt Then
-            MessageBox.Show(DateDiff(intervall, Now.Date, buchungsdatum).ToString)
+        If DateDiff(DateInterval.Day, Now.AddDays(-1), buchungsdatum) <= tageexakt Then
+            MessageBox.Show(DateDiff(DateInterval.Day, Now.Date, buchungsdatum).ToString)
             MessageBox.Show(tageexakt)
             MsgBox("Kurzfristig geplantes Eigenstudium (" & vorlauf & " Tage vorher) kann nur in Absprache mit dem Servicebüro oder dem Leiter der Stabsstelle angemeldet werden.")
             Return False
@@ -367,7 +350,6 @@ Module Kriterienkatalog
 
         con.ConnectionString = Connection.Conection
         com.Connection = con
-        Dim intervall As DateInterval = DateInterval.Day
         Try
             con.Open()
             com.CommandText = "SELECT `Eintragungen`.`stud_id` AS `stud_id`, `Studenten`.`Matrikelnummer` AS `Matrikelnummer`, `Studenten`.`Name` AS `Name`, `Studenten`.`Vorname` AS `Vorname`, `Eintragungen`.`Datum` AS `Datum` FROM Studenten, Eintragungen WHERE `Studenten`.`stud_id`=`Eintragungen`.`stud_id` AND `Studenten`.`Matrikelnummer` = @Matrikelnummer;"
@@ -378,7 +360,7 @@ Module Kriterienkatalog
                 ' Both dates are parsed with the current culture, so the stored dates and the
                 ' picker text must use a format that culture can read.
                 Dim tageseintrag As DateTime = CDate(reader("Datum"))
-                If Math.Abs(DateDiff(intervall, tageseintrag, Convert.ToDateTime(checkdate))) = 1 Then
+                If Math.Abs(DateDiff(DateInterval.Day, tageseintrag, Convert.ToDateTime(checkdate))) = 1 Then
                     MsgBox("Es ist bereits ein EST am Vortag/Folgetag gebucht. Eintragung kann daher nicht erfolgen.")
                     con.Close()
                     Return False

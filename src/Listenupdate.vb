@@ -22,7 +22,7 @@ Module Listenupdate
         cnn.ConnectionString = Connection.Conection()  'Verbindung zum Objekt aufbauen
         cmd.Connection = cnn
 
-        Dim Studenten, studgru_id, Sprachkurs As String
+        Dim studgru_id As String
 
         Try
                 cnn.Open() 'Verbindung zur Datenbank aufbauen
@@ -37,8 +37,6 @@ Module Listenupdate
                 ' If several rows match, the values from the last row read are kept.
                 While myReader.Read()
                     studgru_id = myReader("studgru_id").ToString
-                    Studenten = myReader("Name").ToString & ", " & myReader("Vorname").ToString
-                    Sprachkurs = myReader("Kursname")
                 End While
                 myReader.Close()
         Catch ex As Exception
@@ -128,7 +126,7 @@ Module Listenupdate
             adminform.LstGleichKurs.Items.Clear()
         End If
 
-        Dim Studenten, SGruppe, Sprachkurs As String
+        Dim Sprachkurs As String
 
         Try
             cnn.Open()
@@ -142,8 +140,6 @@ Module Listenupdate
             myReader = cmd.ExecuteReader()
                 ' As in the group list, the last matching row wins.
                 While myReader.Read()
-                    SGruppe = myReader("Studiengruppe").ToString
-                    Studenten = myReader("Name").ToString & ", " & myReader("Vorname").ToString
                     Sprachkurs = myReader("Kursname").ToString
 
                 End While

@@ -2,8 +2,6 @@ Imports MySql.Data.MySqlClient
 
 Public Class usrClient
 
-    Private globalDatum As String
-
     Private Sub cmdGetout_Click(sender As Object, e As EventArgs) Handles cmdGetout.Click
 
         ' Ends the whole application, including the login form, not just this window.
@@ -29,12 +27,7 @@ Public Class usrClient
         Dim command As New MySqlCommand                             'der neue command
         Dim myReader As MySqlDataReader                             'der neue Reader
 
-        Dim datum As String
-        datum = pckDate.Text                                 'datum in die lokale Variable
-
-
-
-        txtInfo.Text = "am " & datum & " sind eingetragen:"        'und es schonmal in der Textbox vormerken
+        txtInfo.Text = "am " & pckDate.Text & " sind eingetragen:"        'und es schonmal in der Textbox vormerken
         conn.ConnectionString = Conection()                            'lässt den Verbindungsstring aus dem Module berechen
         command.Connection = conn                                            'deklariert conn als den Verbindungspunkt
 
@@ -118,7 +111,6 @@ Public Class usrClient
         End If
 
 
-        Dim Gruppenname As String
         Dim sprachkurs_id As String
         Dim kursname As String
         Dim stud_id As String
@@ -140,7 +132,6 @@ Public Class usrClient
             ' If there are several rows, the last row's values win. If there are none, the
             ' variables stay Nothing.
             Do While myReader.Read()
-                Gruppenname = myReader("Studiengruppe").ToString()
                 stud_id = myReader("stud_id")
                 sprachkurs_id = myReader("sprachkurs_id").ToString()
                 kursname = myReader("Kursname")
@@ -168,8 +159,6 @@ Public Class usrClient
                 ' This text must match the Status value that the insert looks up, so the list
                 ' shows the same state as the stored row.
                 Eintragungen.SubItems.Add("Noch nicht bestätigt") 'Status
-
-                Eintragungen = Nothing
             Catch ex As Exception
 
                 MsgBox(ex.Message)
@@ -182,7 +171,6 @@ Public Class usrClient
             Eintragungen = lstEingetragen.Items.Add(pckDate.Text)
             Eintragungen.SubItems.Add("")
             Eintragungen.SubItems.Add("Noch nicht bestätigt") 'Status
-            Eintragungen = Nothing
         End If
 
 
@@ -243,7 +231,6 @@ Public Class usrClient
         Einfaerben(ActiveForm.Name)
 
         Me.Enabled = True
-        Exit Sub
 
 
     End Sub
@@ -283,7 +270,7 @@ Public Class usrClient
             myReader = command.ExecuteReader()
             Do While myReader.Read()
                 vollerName = myReader("Vorname") & " " & myReader("Name")
-                studiengruppe = (myReader("Studiengruppe"))
+                studiengruppe = myReader("Studiengruppe")
                 kursname = myReader("Kursname").ToString()
 
                 adminWert = myReader("Admin").ToString
@@ -313,8 +300,8 @@ Public Class usrClient
             Do While myReader.Read()
                 ' Fehlquote is a percentage of the group that may be absent at the same time. It
                 ' is used in the quota calculation below.
-                Fehlquote = (myReader("Fehlquote")) 'Als Label wird die Tage plus die Anzahl der Tage die bleiben ausgegeben.
-                AnzahlTage = (myReader("AnzahlTage"))
+                Fehlquote = myReader("Fehlquote") 'Als Label wird die Tage plus die Anzahl der Tage die bleiben ausgegeben.
+                AnzahlTage = myReader("AnzahlTage")
                 ' The picker is limited to the semester. MinDate is set first, so Semvon must not
                 ' be later than the current MaxDate, or the setter throws.
                 pckDate.MinDate = myReader("Semvon")
@@ -331,7 +318,6 @@ Public Class usrClient
         conn.Close()
         ' Counts only non-archived students of the student's own group.
         Dim iStudenten As Integer = 0
-        Dim temp As String
         'Hier wird die Anzahl der Studenten der jeweiligen Gruppe ermittelt
         Try
             conn.Open() 'Hier wird die Verbindung zu SQL geöffnet
@@ -340,8 +326,6 @@ Public Class usrClient
             command.Parameters.AddWithValue("@gruppe", If(studiengruppe, ""))
             myReader = command.ExecuteReader()
             Do While myReader.Read()
-                temp = myReader("Name").ToString()
-
                 iStudenten = iStudenten + 1
             Loop
 
@@ -357,11 +341,9 @@ Public Class usrClient
         'Hier wird die Anzahl der Eigentage berechnet
         Try
 
-            Dim calcstu As Integer
             ' Worked example: 25 students at a Fehlquote of 10 gives 2.5, which Fix truncates to
             ' 2. With fewer than 10 students at 10 %, the result is 0.
-            calcstu = CInt(Fix(iStudenten * Fehlquote / 100))
-            estquote = calcstu
+            estquote = CInt(Fix(iStudenten * Fehlquote / 100))
 
         Catch ex As Exception
             MsgBox(ex.Message)
@@ -392,7 +374,6 @@ Public Class usrClient
                     Eintragungen = lstEingetragen.Items.Add(myReader("Datum").ToString)
                     Eintragungen.SubItems.Add(myReader("Kursname").ToString)
                     Eintragungen.SubItems.Add(myReader("Status").ToString)
-                    Eintragungen = Nothing
                 Else
                     If myReader("Info") = 1 Then 'Eintrag welcher die Löschung stattgefunden hat bzw hatte
                         MsgBox("Der folgende EST wurde von " & myReader("StatvonWem") & " gelöscht: " & myReader("Datum"))
