@@ -290,7 +290,7 @@ Public Class usrClient
 
         txt1.Text = "Name: " & vollerName & " Studiengruppe: " & studiengruppe & " Sprachkurs: " & kursname
 
-        'Tage kalender werden und ESTProTag bekommt die Anzahl festgelegt
+        'Tage kalender werden und Fehlquote bekommt die Anzahl festgelegt
         Try
             conn.Open() 'Hier wird die Verbindung zu SQL geöffnet
             command.CommandText = "SELECT `Studiengruppen`.`Fehlquote` AS `Fehlquote`, `Studiengruppen`.`AnzahlTage` AS `AnzahlTage`, `Studiengruppen`.`Semvon` AS `Semvon`, `Studiengruppen`.`Sembis` AS `Sembis` FROM Studiengruppen WHERE Studiengruppe = @gruppe " 'Hier wird die Anzahl der Eigentage erfragt.
